@@ -83,7 +83,7 @@ Partial Public Class CargarEmisiones
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents ctrHeaderId As Global.VentasPartner.CtrHeader
+    Protected WithEvents ctrHeaderId As Global.VentasPartner.Ctr_Header
 
     '''<summary>
     '''ctrMenuId control.
@@ -92,7 +92,7 @@ Partial Public Class CargarEmisiones
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents ctrMenuId As Global.VentasPartner.CtrMenu
+    Protected WithEvents ctrMenuId As Global.VentasPartner.Ctr_Menuleft
 
     '''<summary>
     '''LnkCalcularID control.

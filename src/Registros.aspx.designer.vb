@@ -20,7 +20,7 @@ Partial Public Class Registros
     '''Campo generado automáticamente.
     '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
     '''</remarks>
-    Protected WithEvents ctrHeaderId As Global.VentasPartner.CtrHeader
+    Protected WithEvents ctrHeaderId As Global.VentasPartner.Ctr_Header
 
     '''<summary>
     '''Control ctrMenuId.
@@ -29,7 +29,7 @@ Partial Public Class Registros
     '''Campo generado automáticamente.
     '''Para modificarlo, mueva la declaración del campo del archivo del diseñador al archivo de código subyacente.
     '''</remarks>
-    Protected WithEvents ctrMenuId As Global.VentasPartner.CtrMenu
+    Protected WithEvents ctrMenuId As Global.VentasPartner.Ctr_Menuleft
 
     '''<summary>
     '''Control LnkCalcularID.

@@ -1,0 +1,12 @@
+<%@ Page Language="vb" AutoEventWireup="false" CodeBehind="Test.aspx.vb" Inherits="VentasPartner.Test" %>
+
+<!DOCTYPE html>
+<html>
+<head runat="server">
+    <title>Test</title>
+</head>
+<body>
+    <form id="form1" runat="server">
+    </form>
+</body>
+</html>
