@@ -245,7 +245,7 @@ Partial Public Class CargarEmisiones
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtFecEmsn_GnrlID As Global.System.Web.UI.HtmlControls.HtmlInputGenericControl
+    Protected WithEvents txtFecEmsn_GnrlID As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''Imgbtn_CalndrFecEmsnID control.

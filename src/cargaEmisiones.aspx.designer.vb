@@ -205,7 +205,7 @@ Partial Public Class CargaEmisiones
     '''Auto-generated field.
     '''To modify move field declaration from designer file to code-behind file.
     '''</remarks>
-    Protected WithEvents txtFecEmsn_GnrlID As Global.System.Web.UI.HtmlControls.HtmlInputGenericControl
+    Protected WithEvents txtFecEmsn_GnrlID As Global.System.Web.UI.HtmlControls.HtmlInputText
 
     '''<summary>
     '''txtKpID control.

@@ -26,10 +26,10 @@ Public Module Datos
 
     Private Function Abrir(catalogo As String) As SqliteConnection
         Dim archivo = Path.Combine(Environment.GetEnvironmentVariable("VP_DATA"), catalogo & ".db")
-        Dim nuevo = Not File.Exists(archivo)
+        Dim esquema = If(File.Exists(archivo), Nothing, File.ReadAllText(Path.Combine(Environment.GetEnvironmentVariable("VP_DB"), catalogo & ".sql")))
         Dim con As New SqliteConnection("Data Source=" & archivo)
         con.Open()
-        If nuevo Then Comando(con, File.ReadAllText(Path.Combine(Environment.GetEnvironmentVariable("VP_DB"), catalogo & ".sql"))).ExecuteNonQuery()
+        If esquema IsNot Nothing Then Comando(con, esquema).ExecuteNonQuery()
         Return con
     End Function
 
@@ -42,4 +42,16 @@ Public Module Datos
         Next
         Return cmd
     End Function
+End Module
+
+''' <summary>The lookup rows that the tests choose from, put in once a data folder.</summary>
+Public Module Listas
+    Public Sub Sembrar()
+        If Consultar("Conciliacion_QV", "SELECT 1 FROM CodAerolineas").Count > 0 Then Return
+        Ejecutar("VentasPartner", "INSERT INTO AgenciaPartner VALUES ('Agencia Uno'); INSERT INTO FormaDePago VALUES ('EFECTIVO'), ('TC');
+            INSERT INTO Oficinas VALUES ('CCS'), ('IND'), ('Agencias Satélites')")
+        Ejecutar("TurboSabre", "INSERT INTO NIVEL_PRIMARIO VALUES ('ACME', 'A'), ('IBM1', 'A'), ('VIEJA', 'I');
+            INSERT INTO Asesores VALUES ('Ana', 'Caracas', 'N'), ('Free Uno', 'Free Lance', 'N'), ('Mesa Uno', 'Caracas', 'S')")
+        Ejecutar("Conciliacion_QV", "INSERT INTO CodAerolineas VALUES ('AA', 'American'), ('AV', 'Avianca')")
+    End Sub
 End Module
