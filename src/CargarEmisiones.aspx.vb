@@ -645,4 +645,8 @@ Public Class CargarEmisiones
     Private Sub txtPc_CmsnTfaNtMontoID_Click(sender As Object, e As EventArgs) Handles txtPc_CmsnTfaNtMontoID.Click
         Overlay_Info()
     End Sub
+
+    Private Sub lnkOverlay_closeID_Click(sender As Object, e As EventArgs) Handles lnkOverlay_closeID.Click
+        pnl_OverlayInfoID.Visible = False
+    End Sub
 End Class

@@ -23,9 +23,14 @@ Public Class Navegador
     ''' changed by campos (a submit button goes in as its name and value there).
     ''' </summary>
     Public Function PostBack(objetivo As String, ParamArray campos As String()) As String
+        Return PostBackArg(objetivo, "", campos)
+    End Function
+
+    ''' <summary>A postback with __EVENTARGUMENT, as a calendar day or a grid button sends it.</summary>
+    Public Function PostBackArg(objetivo As String, argumento As String, ParamArray campos As String()) As String
         Dim datos = CamposDelForm()
         datos("__EVENTTARGET") = objetivo
-        datos("__EVENTARGUMENT") = ""
+        datos("__EVENTARGUMENT") = argumento
         For i = 0 To campos.Length - 1 Step 2
             datos(campos(i)) = campos(i + 1)
         Next
@@ -34,9 +39,9 @@ Public Class Navegador
     End Function
 
     Private Function Recibir(respuesta As HttpResponseMessage) As String
-        Assert.Equal(HttpStatusCode.OK, respuesta.StatusCode)
         Url = respuesta.RequestMessage.RequestUri
         Html = respuesta.Content.ReadAsStringAsync().Result
+        Assert.True(respuesta.StatusCode = HttpStatusCode.OK, respuesta.StatusCode & " " & Regex.Match(Html, "Exception\]:[^<]*").Value)
         Return Html
     End Function
 

@@ -16,7 +16,7 @@ Public Class Motor
 
     Public Sub New(catalogo As String)
         _catalogo = catalogo
-        _conexion = New SqliteConnection("Data Source=" & Archivo(catalogo))
+        _conexion = New SqliteConnection("Pooling=False;Data Source=" & Archivo(catalogo))
         _conexion.Open()
         raw.sqlite3_busy_timeout(_conexion.Handle, 10000)
         _conexion.CreateFunction(Of String, Object, String)("DATENAME", AddressOf DateName)
