@@ -6,6 +6,7 @@
 <!DOCTYPE html>
 <html>
 <head runat="server">
+    <meta charset="utf-8" />
     <title>Cargar Emisiones</title>
 </head>
 <body>
