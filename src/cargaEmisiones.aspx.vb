@@ -533,14 +533,15 @@ Public Class CargaEmisiones
 
             txtAssrNoSeguroID.Value = Ruta_Busqueda
 
-            ' This is the only place in this page that re-enables Save, so a record can be saved
-            ' only after Calcular has run without error on that page instance.
-            btn_GuardarID.Disabled = False
-            btn_GuardarID.Attributes.CssStyle.Add("cursor", "Pointer")
-            ctr_modalinfoID.CargarTextModal("Cálculos realizados correctamente.", 1)
         Catch ex As Exception
             ctr_modalinfoID.CargarTextModal("Hubo un error al generar el cálculo de los registros.", 1)
+            Exit Sub
         End Try
+        ' This is the only place in this page that re-enables Save, so a record can be saved only
+        ' after Calcular has run without error on that page instance.
+        btn_GuardarID.Disabled = False
+        btn_GuardarID.Attributes.CssStyle.Add("cursor", "Pointer")
+        ctr_modalinfoID.CargarTextModal("Cálculos realizados correctamente.", 1)
 
 
     End Sub

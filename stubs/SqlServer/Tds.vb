@@ -18,9 +18,8 @@ Public Class TipoTds
         If t.StartsWith("BIT") Then Return New TipoTds With {.Codigo = &H68, .Largo = 1}
         If t.StartsWith("FLOAT") OrElse t.StartsWith("REAL") OrElse t.StartsWith("DOUBLE") Then Return New TipoTds With {.Codigo = &H6D, .Largo = 8}
         If t.Contains("DATE") Then Return New TipoTds With {.Codigo = &H6F, .Largo = 8}
-        If t.StartsWith("DECIMAL") OrElse t.StartsWith("NUMERIC") OrElse t.StartsWith("MONEY") Then
+        If t.StartsWith("DECIMAL") OrElse t.StartsWith("NUMERIC") Then
             Dim tipo As New TipoTds With {.Codigo = &H6A, .Largo = 17, .Precision = 18, .Escala = 0}
-            If t.StartsWith("MONEY") Then tipo.Precision = 19 : tipo.Escala = 4
             Dim partes = t.Split("("c, ","c, ")"c)
             If partes.Length > 1 Then tipo.Precision = CByte(partes(1).Trim())
             If partes.Length > 2 AndAlso partes(2).Trim() <> "" Then tipo.Escala = CByte(partes(2).Trim())
@@ -172,7 +171,7 @@ Public Class Tds
     End Sub
 
     Public Sub ReturnValue(ordinal As Integer, p As ParametroRpc, v As Object)
-        Dim tipo = If(p.Tipo.Codigo = &HA7 OrElse p.Tipo.Codigo = &HEF, New TipoTds(), p.Tipo)
+        Dim tipo = If(p.Tipo.Codigo = &HE7, New TipoTds(), p.Tipo)
         _w.Write(CByte(&HAC)) : _w.Write(CUShort(ordinal))
         BVarChar(p.Nombre)
         _w.Write(CByte(1)) : _w.Write(0) : _w.Write(CUShort(1))
@@ -217,11 +216,9 @@ Public Class TdsLector
         p.Tipo = tipo
         Dim maximo = 0
         Select Case tipo.Codigo
-            Case &HE7, &HA7, &HEF, &HAF
+            Case &HE7
                 maximo = UInt16()
                 Bytes(5)
-            Case &HA5, &HAD
-                maximo = UInt16()
             Case &H6A, &H6C
                 tipo.Largo = Byte1() : tipo.Precision = Byte1() : tipo.Escala = Byte1()
                 tipo.Codigo = &H6A
@@ -256,27 +253,16 @@ Public Class TdsLector
     Private Shared Function Convertir(tipo As TipoTds, datos As Byte()) As Object
         If datos Is Nothing Then Return DBNull.Value
         Select Case tipo.Codigo
-            Case &HE7, &HEF : Return Encoding.Unicode.GetString(datos)
-            Case &HA7, &HAF : Return Encoding.Latin1.GetString(datos)
-            Case &H26, &H68
-                Dim largo(7) As Byte
-                Array.Copy(datos, largo, datos.Length)
-                If datos.Length < 8 AndAlso (datos.Last() And &H80) <> 0 AndAlso tipo.Codigo = &H26 Then
-                    For i = datos.Length To 7 : largo(i) = &HFF : Next
-                End If
-                Return BitConverter.ToInt64(largo, 0)
-            Case &H6D : Return If(datos.Length = 4, CDbl(BitConverter.ToSingle(datos, 0)), BitConverter.ToDouble(datos, 0))
+            Case &HE7 : Return Encoding.Unicode.GetString(datos)
+            Case &H26 : Return If(datos.Length = 8, BitConverter.ToInt64(datos, 0), CLng(BitConverter.ToInt32(datos, 0)))
+            Case &H68 : Return CLng(datos(0))
+            Case &H6D : Return BitConverter.ToDouble(datos, 0)
             Case &H6A
                 Dim magnitud As New BigInteger(datos.Skip(1).Concat(New Byte() {0}).ToArray())
                 Dim valor = CDec(magnitud) / CDec(Math.Pow(10, tipo.Escala))
                 Return CDbl(If(datos(0) = 0, -valor, valor))
             Case &H6F
-                Dim f As DateTime
-                If datos.Length = 4 Then
-                    f = New DateTime(1900, 1, 1).AddDays(BitConverter.ToUInt16(datos, 0)).AddMinutes(BitConverter.ToUInt16(datos, 2))
-                Else
-                    f = New DateTime(1900, 1, 1).AddDays(BitConverter.ToInt32(datos, 0)).AddMilliseconds(Math.Round(BitConverter.ToUInt32(datos, 4) / 0.3))
-                End If
+                Dim f = New DateTime(1900, 1, 1).AddDays(BitConverter.ToInt32(datos, 0)).AddMilliseconds(Math.Round(BitConverter.ToUInt32(datos, 4) / 0.3))
                 Return f.ToString("yyyy-MM-dd HH:mm:ss.fff", CultureInfo.InvariantCulture)
         End Select
         Throw New NotSupportedException("TDS type 0x" & tipo.Codigo.ToString("X2") & " is not supported.")
