@@ -51,9 +51,7 @@ Public Class CargaEmisionesTest
             {"txtAlicuotaID", "0"}, {"txtMontoCmsnID", "0"}, {"txtFrzaVnt16prcID", "6.4"}, {"txtQv84prcID", "33.6"},
             {"txtQv05prcID", "2.5"}, {"txtAssr60prcID", "3.84"}, {"txtMesaAyd40prcID", "2.56"},
             {"txtSeguroAssrID", "38.65"}, {"txtAssrNoSeguroID", "CCS"}}
-        For Each par In esperado
-            Assert.True(par.Value = web.Valor(par.Key), par.Key & ": " & web.Valor(par.Key))
-        Next
+        web.VerValores(esperado)
         Assert.Equal(35D, CDec(web.Valor("txt35porcAID").Replace("%", "")))
 
         web.PostBack("btn_GuardarID")

@@ -83,6 +83,13 @@ Public Class Navegador
         Return If(Atributos(m.Value).GetValueOrDefault("value"), "")
     End Function
 
+    ''' <summary>Checks the value of each input named.</summary>
+    Public Sub VerValores(esperado As IDictionary(Of String, String))
+        For Each par In esperado
+            Assert.True(par.Value = Valor(par.Key), par.Key & ": " & Valor(par.Key))
+        Next
+    End Sub
+
     ''' <summary>The text inside the element with that id.</summary>
     Public Function Texto(id As String) As String
         Dim m = Regex.Match(Html, "<(\w+)\b[^>]*\bid=""" & id & """[^>]*>(.*?)</\1>", RegexOptions.Singleline)

@@ -151,29 +151,25 @@ Public Class Sesion
         Loop
 
         Dim valores As New Dictionary(Of String, Object)(StringComparer.OrdinalIgnoreCase)
-        Dim salida As New Tds()
-        If procedimiento Is Nothing Then
-            ' sp_executesql: @stmt, @params, then the named values.
-            For Each p In parametros.Skip(2)
-                valores(p.Nombre) = p.Valor
-            Next
-            Correr(salida, CStr(parametros(0).Valor), valores, &HFF)
-            salida.Raw(New Byte() {&H79, 0, 0, 0, 0})
-            salida.Raw(Tds.Done(&HFE, 0, 0))
-            Return salida.ToArray()
-        End If
-
         For Each p In parametros
             valores(p.Nombre) = p.Valor
         Next
-        Dim nombre = procedimiento.Replace("[", "").Replace("]", "").Split("."c).Last()
-        Dim archivo = Path.Combine(CarpetaEsquema, nombre & ".sql")
-        If Not File.Exists(archivo) Then
-            salida.Error("Could not find stored procedure '" & procedimiento & "'.", 2812)
-            salida.Raw(Tds.Done(&HFE, 2, 0))
-            Return salida.ToArray()
+        Dim salida As New Tds()
+        Dim sql As String
+        If procedimiento Is Nothing Then
+            ' sp_executesql: @stmt, @params, then the named values.
+            sql = CStr(parametros(0).Valor)
+        Else
+            Dim nombre = procedimiento.Replace("[", "").Replace("]", "").Split("."c).Last()
+            Dim archivo = Path.Combine(CarpetaEsquema, nombre & ".sql")
+            If Not File.Exists(archivo) Then
+                salida.Error("Could not find stored procedure '" & procedimiento & "'.", 2812)
+                salida.Raw(Tds.Done(&HFE, 2, 0))
+                Return salida.ToArray()
+            End If
+            sql = File.ReadAllText(archivo)
         End If
-        Dim ultimo = Correr(salida, File.ReadAllText(archivo), valores, &HFF)
+        Dim ultimo = Correr(salida, sql, valores, &HFF)
         If ultimo Is Nothing Then
             salida.Raw(Tds.Done(&HFE, 2, 0))
             Return salida.ToArray()
