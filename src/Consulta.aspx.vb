@@ -419,8 +419,9 @@ Public Class Consulta
     End Sub
 
     Private Sub Grdvw_consultaID_PageIndexChanging(sender As Object, e As GridViewPageEventArgs) Handles Grdvw_consultaID.PageIndexChanging
-        ' This only records the new index. Rows are bound only through LlenarGridConsulta.
+        ' Records the new index and binds the rows again, as GoPage does.
         Grdvw_consultaID.PageIndex = e.NewPageIndex
+        LlenarGridConsulta()
     End Sub
 
     Private Sub Grdvw_consultaID_RowDeleted(sender As Object, e As GridViewDeletedEventArgs) Handles Grdvw_consultaID.RowDeleted

@@ -58,6 +58,10 @@ Public Class ConsultaTest
         Assert.Equal({"CF-3"}, Boletos(Consultar("lst_asesorID", "Eva Filtro", "lst_LaID", "AV- Avianca")))
     End Sub
 
+    Private Shared Function Boton(web As Navegador, texto As String) As String
+        Return Regex.Match(web.Html, "name=""([^""]+)"" value=""" & texto & """").Groups(1).Value
+    End Function
+
     <Fact>
     Public Sub PageListMovesToTheChosenPage()
         For i = 1 To 12
@@ -68,6 +72,10 @@ Public Class ConsultaTest
         Assert.Equal("2", Regex.Match(web.Html, "lblTotalNumberOfPages[^>]*>(\d+)<").Groups(1).Value)
         Dim lista = Regex.Match(web.Html, "<select name=""([^""]*paginasDropDownList)""").Groups(1).Value
         web.PostBack(lista, lista, "2")
+        Assert.Equal({"CP-11", "CP-12"}, Boletos(web))
+        web.PostBack("", Boton(web, "Anterior"), "Anterior")
+        Assert.Equal(Enumerable.Range(1, 10).Select(Function(i) "CP-" & i.ToString("00")), Boletos(web))
+        web.PostBack("", Boton(web, "Siguiente"), "Siguiente")
         Assert.Equal({"CP-11", "CP-12"}, Boletos(web))
     End Sub
 
