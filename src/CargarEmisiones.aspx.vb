@@ -72,7 +72,7 @@ Public Class CargarEmisiones
         Dim Dato As DataTable
 
         Query_Datos = "SELECT * FROM dbo.AgenciaPartner"
-        cn = New SqlDataAdapter(Query_Datos, "Data Source=sqlserver.example;Initial Catalog=VentasPartner;User ID=app_user;Password=YOUR_PASSWORD")
+        cn = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
         Dato = New DataTable
         Try
             cn.Fill(Dato)
@@ -82,7 +82,7 @@ Public Class CargarEmisiones
             lst_AgenciaID.DataValueField = "AgenciaPartner"
             lst_AgenciaID.DataBind()
         Catch ex As Exception
-            MsgBox("Error")
+            ClientScript.RegisterStartupScript(Me.GetType(), "Error", "alert('Error');", True)
         End Try
     End Sub
 
@@ -93,7 +93,7 @@ Public Class CargarEmisiones
         Dim Dato As DataTable
 
         Query_Datos = "SELECT * FROM dbo.FormaDePago"
-        cn = New SqlDataAdapter(Query_Datos, "Data Source=sqlserver.example;Initial Catalog=VentasPartner;User ID=app_user;Password=YOUR_PASSWORD")
+        cn = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
         Dato = New DataTable
         Try
             cn.Fill(Dato)
@@ -101,7 +101,7 @@ Public Class CargarEmisiones
             Lst_FormaPagoID.DataValueField = "FormaDePago"
             Lst_FormaPagoID.DataBind()
         Catch ex As Exception
-            MsgBox("Error")
+            ClientScript.RegisterStartupScript(Me.GetType(), "Error", "alert('Error');", True)
         End Try
     End Sub
 
@@ -112,7 +112,7 @@ Public Class CargarEmisiones
         Dim Dato As DataTable
 
         Query_Datos = "SELECT * FROM dbo.Oficinas"
-        cn = New SqlDataAdapter(Query_Datos, "Data Source=sqlserver.example;Initial Catalog=VentasPartner;User ID=app_user;Password=YOUR_PASSWORD")
+        cn = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
         Dato = New DataTable
         Try
             cn.Fill(Dato)
@@ -120,7 +120,7 @@ Public Class CargarEmisiones
             LstOfnaScrslID.DataValueField = "Oficinas"
             LstOfnaScrslID.DataBind()
         Catch ex As Exception
-            MsgBox("Error")
+            ClientScript.RegisterStartupScript(Me.GetType(), "Error", "alert('Error');", True)
         End Try
     End Sub
 
@@ -131,7 +131,7 @@ Public Class CargarEmisiones
         Dim Dato As DataTable
 
         Query_Datos = "SELECT EMPRESA, STATUS FROM TurboSabre.dbo.NIVEL_PRIMARIO"
-        cn = New SqlDataAdapter(Query_Datos, "Data Source=sqlserver.example;Initial Catalog=VentasPartner;User ID=app_user;Password=YOUR_PASSWORD")
+        cn = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
         Dato = New DataTable
         Try
             cn.Fill(Dato)
@@ -139,7 +139,7 @@ Public Class CargarEmisiones
             Lst_corporativaID.DataValueField = "EMPRESA"
             Lst_corporativaID.DataBind()
         Catch ex As Exception
-            MsgBox("Error")
+            ClientScript.RegisterStartupScript(Me.GetType(), "Error", "alert('Error');", True)
         End Try
     End Sub
 
@@ -150,7 +150,7 @@ Public Class CargarEmisiones
         Dim Dato As DataTable
 
         Query_Datos = "SELECT Codigo, Codigo + '- ' + Descripcion AS Linea_Aerea FROM Conciliacion_QV.dbo.CodAerolineas"
-        cn = New SqlDataAdapter(Query_Datos, "Data Source=sqlserver.example;Initial Catalog=VentasPartner;User ID=app_user;Password=YOUR_PASSWORD")
+        cn = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
         Dato = New DataTable
         Try
             cn.Fill(Dato)
@@ -163,7 +163,7 @@ Public Class CargarEmisiones
 
             Lst_LaID.DataBind()
         Catch ex As Exception
-            MsgBox("Error")
+            ClientScript.RegisterStartupScript(Me.GetType(), "Error", "alert('Error');", True)
         End Try
     End Sub
 
@@ -174,7 +174,7 @@ Public Class CargarEmisiones
         Dim Dato As DataTable
 
         Query_Datos = "SELECT Asesor FROM TurboSabre.dbo.Asesores WHERE Ubic_Asesor = 'Free Lance' ORDER BY Asesor ASC"
-        cn = New SqlDataAdapter(Query_Datos, "Data Source=sqlserver.example;Initial Catalog=VentasPartner;User ID=app_user;Password=YOUR_PASSWORD")
+        cn = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
         Dato = New DataTable
         Try
             cn.Fill(Dato)
@@ -185,7 +185,7 @@ Public Class CargarEmisiones
 
             Lst_FreelanceID.DataBind()
         Catch ex As Exception
-            MsgBox("Error")
+            ClientScript.RegisterStartupScript(Me.GetType(), "Error", "alert('Error');", True)
         End Try
     End Sub
 
@@ -248,7 +248,7 @@ Public Class CargarEmisiones
         Dim dec_X_sobr_TarifNta As Double
         dec_X_sobr_TarifNta = ((CDbl(txtTarifaNt_ParnID.Value) * 8) / 100)
         ' Rounds to two decimals by formatting with N2 and parsing back. The same pattern is used
-        ' for every result below. Example: 8% of 1250.00 is 100.00.
+        ' for every amount below; the rate keeps four. Example: 8% of 1250.00 is 100.00.
         dec_X_sobr_TarifNta = CDbl(dec_X_sobr_TarifNta.ToString("N2"))
         txt8porc_CmsnID.Value = CStr(dec_X_sobr_TarifNta)
 
@@ -294,16 +294,16 @@ Public Class CargarEmisiones
         Dim dec_CargFeePrcCmsSgroPX As Double
         dec_CargFeePrcCmsSgroPX = 0
         If Lst_corporativaID.SelectedValue.ToString = "IBM1" Then
-            ' For IBM1 the rate is 3.5. For every other company it is the fraction 0.04.
+            ' For IBM1 the rate is 3.5%, for every other company 4%, both as fractions.
             ' FormatPercent below shows the value times 100.
-            dec_CargFeePrcCmsSgroPX = 3.5
+            dec_CargFeePrcCmsSgroPX = (3.5 / 100)
 
         Else
             dec_CargFeePrcCmsSgroPX = (4 / 100)
 
         End If
 
-        dec_CargFeePrcCmsSgroPX = CDbl(dec_CargFeePrcCmsSgroPX.ToString("N2"))
+        dec_CargFeePrcCmsSgroPX = CDbl(dec_CargFeePrcCmsSgroPX.ToString("N4"))
         ' FormatPercent(0.04) gives "4.00%". CargaRegistro_BD strips the "%" and saves 4.00, not
         ' 0.04.
         txt35porcAID.Value = FormatPercent(dec_CargFeePrcCmsSgroPX)

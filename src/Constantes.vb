@@ -5,7 +5,7 @@ Imports System.Web.UI
 
 Public Module Constantes
     'Global
-    Public Const _str_Conexion As String = "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=<db_user>;Password=<db_password>"
+    Public ReadOnly _str_Conexion As String = ConnectionStrings("VentasPartner").ConnectionString
     ''' <summary>
     ''' Values start at 1, so an unset variable (0) matches no member.
     ''' </summary>

@@ -44,7 +44,7 @@ Public Class Consulta
         ' Only corporate clients with STATUS 'A' are offered.
         strConsulta = "SELECT EMPRESA, STATUS FROM TurboSabre.dbo.NIVEL_PRIMARIO WHERE STATUS = 'A' ORDER BY EMPRESA ASC "
 
-        da = New SqlDataAdapter(strConsulta, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=app_user;Password=YOUR_PASSWORD")
+        da = New SqlDataAdapter(strConsulta, ConnectionStrings("Consulta").ConnectionString)
         dt = New DataTable
         Try
             da.Fill(dt)
@@ -72,7 +72,7 @@ Public Class Consulta
         ' description, and that text is what the airline filter sends as @la.
         strConsulta = "SELECT Codigo, Codigo + '- ' + Descripcion AS Linea_Aerea FROM Conciliacion_QV.dbo.CodAerolineas"
 
-        da = New SqlDataAdapter(strConsulta, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=app_user;Password=YOUR_PASSWORD")
+        da = New SqlDataAdapter(strConsulta, ConnectionStrings("Consulta").ConnectionString)
         dt = New DataTable
 
         Try
@@ -101,7 +101,7 @@ Public Class Consulta
         ' alphabetically, not in date order: "April 2024" comes before "January 2023".
         strConsulta = "SELECT DISTINCT DATENAME(mm, FechaEmision) + ' ' + DATENAME(yyyy, FechaEmision) AS Fecha from dbo.BD_VentasDolares order by Fecha asc"
 
-        da = New SqlDataAdapter(strConsulta, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=app_user;Password=YOUR_PASSWORD")
+        da = New SqlDataAdapter(strConsulta, ConnectionStrings("Consulta").ConnectionString)
         dt = New DataTable
 
         Try
@@ -128,7 +128,7 @@ Public Class Consulta
 
         strConsulta = "select DISTINCT ProcesoGVAsesor from dbo.BD_VentasDolares order by ProcesoGVAsesor asc"
 
-        da = New SqlDataAdapter(strConsulta, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=app_user;Password=YOUR_PASSWORD")
+        da = New SqlDataAdapter(strConsulta, ConnectionStrings("Consulta").ConnectionString)
         dt = New DataTable
 
         Try
@@ -186,7 +186,7 @@ Public Class Consulta
             Dim data As SqlDataAdapter
             Dim dt As DataTable
 
-            data = New SqlDataAdapter(strConsulta, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=app_user;Password=YOUR_PASSWORD")
+            data = New SqlDataAdapter(strConsulta, ConnectionStrings("Consulta").ConnectionString)
             ' The parameter names must match the placeholders used in WHERE.
             AgregarParametros(data.SelectCommand)
 
@@ -195,7 +195,7 @@ Public Class Consulta
             Dim dataCont As SqlDataAdapter
             Dim dtCont As DataTable
 
-            dataCont = New SqlDataAdapter(strConsultaCount, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=app_user;Password=YOUR_PASSWORD")
+            dataCont = New SqlDataAdapter(strConsultaCount, ConnectionStrings("Consulta").ConnectionString)
             AgregarParametros(dataCont.SelectCommand)
 
             dtCont = New DataTable
@@ -203,7 +203,7 @@ Public Class Consulta
             Dim dataSuma As SqlDataAdapter
             Dim dtSuma As DataTable
 
-            dataSuma = New SqlDataAdapter(strConsultaSuma, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=app_user;Password=YOUR_PASSWORD")
+            dataSuma = New SqlDataAdapter(strConsultaSuma, ConnectionStrings("Consulta").ConnectionString)
             AgregarParametros(dataSuma.SelectCommand)
 
             dtSuma = New DataTable
@@ -367,7 +367,7 @@ Public Class Consulta
     ''' </summary>
     Private Shared Function GetData(query As String, id As String) As DataTable
         Dim dt As New DataTable()
-        Using con As New SqlConnection("Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=app_user;Password=YOUR_PASSWORD")
+        Using con As New SqlConnection(ConnectionStrings("Consulta").ConnectionString)
             Using cmd As New SqlCommand()
                 With cmd
                     .CommandText = query
@@ -426,9 +426,9 @@ Public Class Consulta
 
     Private Sub Grdvw_consultaID_RowDeleted(sender As Object, e As GridViewDeletedEventArgs) Handles Grdvw_consultaID.RowDeleted
         If e.Exception Is Nothing Then
-            MsgBox("Row deleted successfully.")
+            ctr_modalinfoID.CargarTextModal("Row deleted successfully.", 1)
         Else
-            MsgBox("An error occurred while attempting to delete the row.")
+            ctr_modalinfoID.CargarTextModal("An error occurred while attempting to delete the row.", 1)
             e.ExceptionHandled = True
         End If
     End Sub
@@ -445,7 +445,7 @@ Public Class Consulta
         ' today's date in server culture plus " / User". Every row sharing this NroTKT is marked.
         strConsulta = "update dbo.BD_VentasDolares set bit_borrado = 1, Registro_Delete = '" + Date.Today.Date.ToString() + " / User' where NroTKT = @NroTKT"
 
-        da = New SqlDataAdapter(strConsulta, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=app_user;Password=YOUR_PASSWORD")
+        da = New SqlDataAdapter(strConsulta, ConnectionStrings("Consulta").ConnectionString)
         da.SelectCommand.Parameters.AddWithValue("@NroTKT", nrotkt.Text)
         dt = New DataTable
 

@@ -51,10 +51,10 @@ Public Class Registros
         Try
             da.Fill(dt)
             GriVw_RegID.DataSource = dt
-            GriVw_RegID.DataBind()
             GriVw_RegID.EmptyDataText = "No hay Datos"
+            GriVw_RegID.DataBind()
         Catch exe As Exception
-            MsgBox("Error" & exe.ToString)
+            ClientScript.RegisterStartupScript(Me.GetType(), "Error", "alert('Error');", True)
         End Try
     End Sub
 

@@ -76,7 +76,7 @@ Public Class Request
         Try
             With oCMD
                 .CommandType = CommandType.StoredProcedure
-                .Connection = New SqlClient.SqlConnection("data source=dbserver.example;initial catalog=VentasPartner;user id=<user>;password=<password>")
+                .Connection = New SqlClient.SqlConnection(ConnectionStrings("Emisiones").ConnectionString)
                 ' With a stored procedure command, values bind to procedure parameters by name, so
                 ' the order of these calls does not matter. Each name must match a procedure
                 ' parameter exactly, or the call fails and the method returns -1.

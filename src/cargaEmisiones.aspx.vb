@@ -125,7 +125,7 @@ Public Class CargaEmisiones
     Public Sub LlenaListAgenciaPartner()
         Dim query As String = Nothing
         query = "SELECT * FROM dbo.AgenciaPartner"
-        Dim con As New SqlClient.SqlDataAdapter(query, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=<user>;Password=<password>")
+        Dim con As New SqlClient.SqlDataAdapter(query, ConnectionStrings("Emisiones").ConnectionString)
         Dim dt As New DataTable
         Try
             con.Fill(dt)
@@ -141,7 +141,7 @@ Public Class CargaEmisiones
     Public Sub LlenarListFormaPago()
         Dim query As String = Nothing
         query = "SELECT * FROM dbo.FormaDePago"
-        Dim con As New SqlClient.SqlDataAdapter(query, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=<user>;Password=<password>")
+        Dim con As New SqlClient.SqlDataAdapter(query, ConnectionStrings("Emisiones").ConnectionString)
         Dim dt As New DataTable
         Try
             con.Fill(dt)
@@ -158,7 +158,7 @@ Public Class CargaEmisiones
     Public Sub LlenarListOfnsScrsl()
         Dim query As String = Nothing
         query = "SELECT * FROM dbo.Oficinas"
-        Dim con As New SqlClient.SqlDataAdapter(query, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=<user>;Password=<password>")
+        Dim con As New SqlClient.SqlDataAdapter(query, ConnectionStrings("Emisiones").ConnectionString)
         Dim dt As New DataTable
         Try
             con.Fill(dt)
@@ -174,7 +174,7 @@ Public Class CargaEmisiones
     Public Sub LlenarListCorporativa()
         Dim query As String = Nothing
         query = "SELECT EMPRESA, STATUS FROM TurboSabre.dbo.NIVEL_PRIMARIO"
-        Dim con As New SqlClient.SqlDataAdapter(query, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=<user>;Password=<password>")
+        Dim con As New SqlClient.SqlDataAdapter(query, ConnectionStrings("Emisiones").ConnectionString)
         Dim dt As New DataTable
         Try
             con.Fill(dt)
@@ -200,7 +200,7 @@ Public Class CargaEmisiones
         ' The value bound below is the combined "Codigo- Descripcion" text. CargaRegistro_BD
         ' splits the code back out of it.
         query = "SELECT Codigo, Codigo + '- ' + Descripcion AS Linea_Aerea FROM Conciliacion_QV.dbo.CodAerolineas"
-        Dim con As New SqlClient.SqlDataAdapter(query, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=<user>;Password=<password>")
+        Dim con As New SqlClient.SqlDataAdapter(query, ConnectionStrings("Emisiones").ConnectionString)
         Dim dt As New DataTable
         Try
             con.Fill(dt)
@@ -215,7 +215,7 @@ Public Class CargaEmisiones
 
     Public Sub LlenarLstFreelance()
         Dim query As String = "SELECT Asesor FROM TurboSabre.dbo.Asesores WHERE Ubic_Asesor = 'Free Lance' ORDER BY Asesor ASC"
-        Dim con As New SqlClient.SqlDataAdapter(query, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=<user>;Password=<password>")
+        Dim con As New SqlClient.SqlDataAdapter(query, ConnectionStrings("Emisiones").ConnectionString)
         Dim dt As New DataTable
         Try
             con.Fill(dt)
@@ -239,7 +239,7 @@ Public Class CargaEmisiones
         ' Advisors exclude freelancers and help-desk staff. Those two groups fill Lst_FreelanceID
         ' and lst_MesaAyudaID instead.
         query = "SELECT Asesor FROM TurboSabre.dbo.Asesores WHERE Ubic_Asesor <> 'Free Lance' AND MesaDeAyuda = 'N' ORDER BY Asesor ASC"
-        Dim con As New SqlClient.SqlDataAdapter(query, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=<user>;Password=<password>")
+        Dim con As New SqlClient.SqlDataAdapter(query, ConnectionStrings("Emisiones").ConnectionString)
         Dim dt As New DataTable
         Try
             con.Fill(dt)
@@ -256,7 +256,7 @@ Public Class CargaEmisiones
     Public Sub LlenarMesaAyuda()
         Dim query As String = Nothing
         query = "SELECT Asesor FROM TurboSabre.dbo.Asesores WHERE MesaDeAyuda = 'S' ORDER BY Asesor ASC"
-        Dim con As New SqlClient.SqlDataAdapter(query, "Data Source=dbserver.example;Initial Catalog=VentasPartner;User ID=<user>;Password=<password>")
+        Dim con As New SqlClient.SqlDataAdapter(query, ConnectionStrings("Emisiones").ConnectionString)
         Dim dt As New DataTable
         Try
             con.Fill(dt)
@@ -370,7 +370,7 @@ Public Class CargaEmisiones
                 Calc_01 = inpt_CrgFeePorcCmsSgroID.Value / 100
             End If
 
-            Calc_01 = Calc_01.ToString("N2")
+            Calc_01 = Calc_01.ToString("N4")
             txt35porcAID.Value = FormatPercent(Calc_01)
 
             'Celda: Cálculo del Total Comisones (B.-Cargos por Venta %35) (B2)

@@ -48,10 +48,10 @@ Public Class CargarEmisionesTest
     End Sub
 
     <Fact>
-    Public Sub CorporateIbm1TakesTheRate35InsteadOf004()
+    Public Sub CorporateIbm1TakesTheRate35PercentInsteadOf4()
         Dim web = Calcular("CR1", "Lst_corporativaID", "IBM1")
-        Assert.Equal(350D, CDec(web.Valor("txt35porcAID").Replace("%", "")))
-        Assert.Equal({"797.5", "-1116.5"}, {web.Valor("txtFeeCmsnSgroPxID"), web.Valor("txt35porcBID")})
+        Assert.Equal(3.5D, CDec(web.Valor("txt35porcAID").Replace("%", "")))
+        Assert.Equal({"797.5", "28.92"}, {web.Valor("txtFeeCmsnSgroPxID"), web.Valor("txt35porcBID")})
     End Sub
 
     <Fact>
