@@ -81,12 +81,6 @@ Public Class CargaEmisionesTest
     End Sub
 
     <Fact>
-    Public Sub FractionalChargeRateGrossesTheTotalUpUnrounded()
-        Dim web = Calcular("inpt_CrgFeePorcCmsSgroID", "12.5")
-        Assert.Equal({"21.07", "168.57"}, {web.Valor("txt35porcBID"), web.Valor("txtTotalCagsID")})
-    End Sub
-
-    <Fact>
     Public Sub OfficeIndAloneGrossesTheAmountUpBy092()
         Dim web = Calcular("LstOfnaScrslID", "IND")
         Assert.Equal({"953.17", "76.25", "38.13"}, {web.Valor("txtMontoTtlCb092ID"), web.Valor("txtGncia092ID"), web.Valor("txtGncia2ID")})

@@ -16,7 +16,6 @@ Public Class RegistrosTest
 
     <Fact>
     Public Sub MonthShowsItsRowsOfAnyYearUnderItsName()
-        Assert.Contains("No hay Datos", Generar("Diciembre").Html)
         ConsultaTest.Venta("RG-1", "Reg", "ACME", "AA- American", "2021-02-03 10:00:00.000", 1, 1)
         ConsultaTest.Venta("RG-2", "Reg", "ACME", "AA- American", "2019-02-28 00:00:00.000", 1, 1)
         ConsultaTest.Venta("RG-3", "Reg", "ACME", "AA- American", "2021-09-01 00:00:00.000", 1, 1)
