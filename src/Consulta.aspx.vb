@@ -59,7 +59,7 @@ Public Class Consulta
             End If
 
         Catch ex As Exception
-            ctr_modalinfoID.CargarTextModal("Error no se pudo cargar la lista de Corporativas.", 1)
+            ctr_modalinfoID.CargarTextModal("Error no se pudo cargar la lista de Corporativas.", Modal_Accion.ok)
         End Try
     End Sub
 
@@ -88,7 +88,7 @@ Public Class Consulta
                 lst_LaID.Items.Insert(0, "No hay Datos")
             End If
         Catch ex As Exception
-            ctr_modalinfoID.CargarTextModal("Error cargando las líneas aereas.", 1)
+            ctr_modalinfoID.CargarTextModal("Error cargando las líneas aereas.", Modal_Accion.ok)
         End Try
     End Sub
 
@@ -117,7 +117,7 @@ Public Class Consulta
                 lst_fecEmsnID.Items.Insert(0, "No hay Datos")
             End If
         Catch ex As Exception
-            ctr_modalinfoID.CargarTextModal("Error cargando Mes y Año.", 1)
+            ctr_modalinfoID.CargarTextModal("Error cargando Mes y Año.", Modal_Accion.ok)
         End Try
     End Sub
 
@@ -144,7 +144,7 @@ Public Class Consulta
                 lst_asesorID.Items.Insert(0, "No hay Datos")
             End If
         Catch ex As Exception
-            ctr_modalinfoID.CargarTextModal("Error cargando la lista de asesores.", 1)
+            ctr_modalinfoID.CargarTextModal("Error cargando la lista de asesores.", Modal_Accion.ok)
         End Try
     End Sub
 
@@ -233,14 +233,14 @@ Public Class Consulta
                 End If
             Catch ex As Exception
                 pnl_infoConsultaID.Visible = False
-                ctr_modalinfoID.CargarTextModal("Error cargando la Consulta.", 1)
+                ctr_modalinfoID.CargarTextModal("Error cargando la Consulta.", Modal_Accion.ok)
             End Try
         Else
             pnl_infoConsultaID.Visible = False
             ' This reloads the page as a fresh request, which resets every list to its first item.
             Response.Redirect(Request.RawUrl)
             WHERE = Nothing
-            ctr_modalinfoID.CargarTextModal("Debe seleccionar por lo menos un filtro.", 1)
+            ctr_modalinfoID.CargarTextModal("Debe seleccionar por lo menos un filtro.", Modal_Accion.ok)
         End If
 
     End Sub
@@ -426,9 +426,9 @@ Public Class Consulta
 
     Private Sub Grdvw_consultaID_RowDeleted(sender As Object, e As GridViewDeletedEventArgs) Handles Grdvw_consultaID.RowDeleted
         If e.Exception Is Nothing Then
-            ctr_modalinfoID.CargarTextModal("Row deleted successfully.", 1)
+            ctr_modalinfoID.CargarTextModal("Row deleted successfully.", Modal_Accion.ok)
         Else
-            ctr_modalinfoID.CargarTextModal("An error occurred while attempting to delete the row.", 1)
+            ctr_modalinfoID.CargarTextModal("An error occurred while attempting to delete the row.", Modal_Accion.ok)
             e.ExceptionHandled = True
         End If
     End Sub
@@ -458,7 +458,7 @@ Public Class Consulta
             LlenarGridConsulta()
 
         Catch ex As Exception
-            ctr_modalinfoID.CargarTextModal("Error no se pudo eliminar el registro.", 1)
+            ctr_modalinfoID.CargarTextModal("Error no se pudo eliminar el registro.", Modal_Accion.ok)
         End Try
 
     End Sub

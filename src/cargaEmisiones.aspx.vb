@@ -134,7 +134,7 @@ Public Class CargaEmisiones
             lst_AgenciaID.DataValueField = "AgenciaPartner"
             lst_AgenciaID.DataBind()
         Catch ex As Exception
-            ctr_modalinfoID.CargarTextModal("Error cargando la lista de Agencias.", 1)
+            ctr_modalinfoID.CargarTextModal("Error cargando la lista de Agencias.", Modal_Accion.ok)
         End Try
     End Sub
 
@@ -150,7 +150,7 @@ Public Class CargaEmisiones
             Lst_FormaPagoID.DataBind()
 
         Catch ex As Exception
-            ctr_modalinfoID.CargarTextModal("Error cargando la lista de Forma de Pago.", 1)
+            ctr_modalinfoID.CargarTextModal("Error cargando la lista de Forma de Pago.", Modal_Accion.ok)
         End Try
 
     End Sub
@@ -166,7 +166,7 @@ Public Class CargaEmisiones
             LstOfnaScrslID.DataValueField = "Oficinas"
             LstOfnaScrslID.DataBind()
         Catch ex As Exception
-            ctr_modalinfoID.CargarTextModal("Error cargando la lista de Oficinas.", 1)
+            ctr_modalinfoID.CargarTextModal("Error cargando la lista de Oficinas.", Modal_Accion.ok)
         End Try
 
     End Sub
@@ -191,7 +191,7 @@ Public Class CargaEmisiones
             End If
 
         Catch ex As Exception
-            ctr_modalinfoID.CargarTextModal("Error no se pudo cargar la lista de Corporativas.", 1)
+            ctr_modalinfoID.CargarTextModal("Error no se pudo cargar la lista de Corporativas.", Modal_Accion.ok)
         End Try
     End Sub
 
@@ -209,7 +209,7 @@ Public Class CargaEmisiones
             Lst_LaID.DataValueField = "Linea_Aerea"
             Lst_LaID.DataBind()
         Catch ex As Exception
-            ctr_modalinfoID.CargarTextModal("Error cargando las líneas aereas.", 1)
+            ctr_modalinfoID.CargarTextModal("Error cargando las líneas aereas.", Modal_Accion.ok)
         End Try
     End Sub
 
@@ -230,7 +230,7 @@ Public Class CargaEmisiones
             End If
 
         Catch ex As Exception
-            ctr_modalinfoID.CargarTextModal("Error cargando la lista de Freelance.", 1)
+            ctr_modalinfoID.CargarTextModal("Error cargando la lista de Freelance.", Modal_Accion.ok)
         End Try
     End Sub
 
@@ -249,7 +249,7 @@ Public Class CargaEmisiones
             lst_asesorID.DataBind()
 
         Catch ex As Exception
-            ctr_modalinfoID.CargarTextModal("Error cargando la lista de Asesores.", 1)
+            ctr_modalinfoID.CargarTextModal("Error cargando la lista de Asesores.", Modal_Accion.ok)
         End Try
     End Sub
 
@@ -266,7 +266,7 @@ Public Class CargaEmisiones
             lst_MesaAyudaID.DataBind()
 
         Catch ex As Exception
-            ctr_modalinfoID.CargarTextModal("Error cargando la lista de Asesores Mesa de Ayuda.", 1)
+            ctr_modalinfoID.CargarTextModal("Error cargando la lista de Asesores Mesa de Ayuda.", Modal_Accion.ok)
         End Try
     End Sub
 
@@ -534,14 +534,14 @@ Public Class CargaEmisiones
             txtAssrNoSeguroID.Value = Ruta_Busqueda
 
         Catch ex As Exception
-            ctr_modalinfoID.CargarTextModal("Hubo un error al generar el cálculo de los registros.", 1)
+            ctr_modalinfoID.CargarTextModal("Hubo un error al generar el cálculo de los registros.", Modal_Accion.ok)
             Exit Sub
         End Try
         ' This is the only place in this page that re-enables Save, so a record can be saved only
         ' after Calcular has run without error on that page instance.
         btn_GuardarID.Disabled = False
         btn_GuardarID.Attributes.CssStyle.Add("cursor", "Pointer")
-        ctr_modalinfoID.CargarTextModal("Cálculos realizados correctamente.", 1)
+        ctr_modalinfoID.CargarTextModal("Cálculos realizados correctamente.", Modal_Accion.ok)
 
 
     End Sub
@@ -653,15 +653,15 @@ Public Class CargaEmisiones
             ' Return codes handled here: 1 means saved, -2 means the ticket number already exists,
             ' and any other value is reported as a generic save error.
             If S_a = 1 Then
-                ctr_modalinfoID.CargarTextModal("Registros guardados correctamente.", 3)
+                ctr_modalinfoID.CargarTextModal("Registros guardados correctamente.", Modal_Accion.refresh)
             ElseIf S_a = -2 Then
-                ctr_modalinfoID.CargarTextModal("El registro no fue guardado. El número de boleto ya existe.", 1)
+                ctr_modalinfoID.CargarTextModal("El registro no fue guardado. El número de boleto ya existe.", Modal_Accion.ok)
             Else
-                ctr_modalinfoID.CargarTextModal("Hubo un error al guardar los registros.", 1)
+                ctr_modalinfoID.CargarTextModal("Hubo un error al guardar los registros.", Modal_Accion.ok)
             End If
 
         Catch ex As Exception
-            ctr_modalinfoID.CargarTextModal("Hubo un error al guardar los registros.", 1)
+            ctr_modalinfoID.CargarTextModal("Hubo un error al guardar los registros.", Modal_Accion.ok)
         End Try
 
     End Sub
