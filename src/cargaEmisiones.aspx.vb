@@ -275,8 +275,8 @@ Public Class CargaEmisiones
         'CALCULOS DE LA TABLA DE COMISIONES
 
         'Cuadro: A.1- Desglose de la Tarifa del Cliente
-        Dim Cuadro9txtPcCmsnTfaNt_Monto As Double           'Sumar cuando hay en la tabla A.-Desglose de la Tarifa del Cliente, hay % 050 Pc CMSN. s/Tfa- NT $ de fee y % 8 Pc CMSN. s/Tfa- NT $ de fee
-        Dim Cuadro9txtPcCmsnTfaNt_MontoB As Double
+        Dim PorcCmsnTfaNt As Double           'Sumar cuando hay en la tabla A.-Desglose de la Tarifa del Cliente, hay % 050 Pc CMSN. s/Tfa- NT $ de fee y % 8 Pc CMSN. s/Tfa- NT $ de fee
+        Dim PorcCmsnTfaNtB As Double
         Dim FeeNoQV As Double                               'FEE no Qv
         Dim TtlSrvcCsto As Double                           'Cálculo del Servicio de Estancia
         Dim Crgo_AjstdoPsjr As Double                       'Cargos Ajustados al Pasajero
@@ -288,7 +288,7 @@ Public Class CargaEmisiones
         Dim Qv_total As Double
         Dim Pxs_Qv As Double
         Dim Cmsn_OfcnLocl As Object
-        Dim Ruta_Busqueda As Object
+        Dim AsesorNoSeguro As Object
         'Cálculo de la tabla A.- Desglose de la Tarifa del Cliente
 
         Try
@@ -306,37 +306,37 @@ Public Class CargaEmisiones
             ' FeeQv= las 3 Cmsn en A - FeeAgncaPrtnr -FeeJalnozoID - FeeFreeLncID
 
             'Celda: Cálculo del % 050 Pc CMSN. s/Tfa NT - $ de fee (A2)
-            Dim DzMil As Double = 0
+            Dim CmsnTfaNt As Double = 0
 
             If txtPc_CmsnTfaNt_MontoID.Value = 0 Then
                 txt8porc_CmsnID.Value = 0
             Else
 
-                Cuadro9txtPcCmsnTfaNt_Monto = 0
-                Cuadro9txtPcCmsnTfaNt_Monto = txtPc_CmsnTfaNt_MontoID.Value
+                PorcCmsnTfaNt = 0
+                PorcCmsnTfaNt = txtPc_CmsnTfaNt_MontoID.Value
                 ' For example, a net fare of 500 and a percentage of 8 give 500 * 8 / 100 = 40.00.
-                ' DzMil stays 0 when the percentage is 0, and that zero carries into the
+                ' CmsnTfaNt stays 0 when the percentage is 0, and that zero carries into the
                 ' commission split further down.
-                DzMil = txtTarifaNt_ParnID.Value * Cuadro9txtPcCmsnTfaNt_Monto / 100
+                CmsnTfaNt = txtTarifaNt_ParnID.Value * PorcCmsnTfaNt / 100
                 ' Formatting to "N2" and assigning back to a Double rounds the value to two
                 ' decimals. The same pattern follows every result below.
-                DzMil = DzMil.ToString("N2")
-                txt8porc_CmsnID.Value = DzMil
+                CmsnTfaNt = CmsnTfaNt.ToString("N2")
+                txt8porc_CmsnID.Value = CmsnTfaNt
 
             End If
 
 
             'Celda: Cálculo del 8% Pc CMSN. s/Tfa NT - $ de fee (A3)
-            Dim MdzMil As Double = 0
+            Dim CmsnTfaNtB As Double = 0
             If txtPc_CmsnTfaNt_MontoBID.Value = 0 Then
                 txt050porc_CmsnID.Value = 0
             Else
 
-                Cuadro9txtPcCmsnTfaNt_MontoB = 0
-                Cuadro9txtPcCmsnTfaNt_MontoB = txtPc_CmsnTfaNt_MontoBID.Value
-                MdzMil = txtTarifaNt_ParnID.Value * (Cuadro9txtPcCmsnTfaNt_MontoB / 100)
-                MdzMil = MdzMil.ToString("N2")
-                txt050porc_CmsnID.Value = MdzMil
+                PorcCmsnTfaNtB = 0
+                PorcCmsnTfaNtB = txtPc_CmsnTfaNt_MontoBID.Value
+                CmsnTfaNtB = txtTarifaNt_ParnID.Value * (PorcCmsnTfaNtB / 100)
+                CmsnTfaNtB = CmsnTfaNtB.ToString("N2")
+                txt050porc_CmsnID.Value = CmsnTfaNtB
 
             End If
 
@@ -453,7 +453,7 @@ Public Class CargaEmisiones
             'Celda ofca_sat= Agencias Satélites
             Dim Ofca_sat As Double = 0
             If LstOfnaScrslID.SelectedValue.ToString = "Agencias Satélites" Then
-                Ofca_sat = DzMil * Alcot
+                Ofca_sat = CmsnTfaNt * Alcot
             Else
                 Ofca_sat = 0
             End If
@@ -461,7 +461,7 @@ Public Class CargaEmisiones
             txtMontoCmsnID.Value = Ofca_sat
 
             '(A.3-Monto Comisión a Agencia Partner FINAL (NETO $)
-            Cmsn_OfcnLocl = DzMil - Ofca_sat - DzMil
+            Cmsn_OfcnLocl = CmsnTfaNt - Ofca_sat - CmsnTfaNt
 
             '----------------------------------------------------------------------
             'Asesor (D.-Información Relativa a la Comisión / Asesores) (Fuerza de Ventas)
@@ -470,9 +470,9 @@ Public Class CargaEmisiones
             If inpt_PorcFzaVntID.Value = 0 Then
                 txtFrzaVnt16prcID.Value = 0
             Else
-                ' This applies the sales-force percentage to DzMil less Ofca_sat. For example,
+                ' This applies the sales-force percentage to CmsnTfaNt less Ofca_sat. For example,
                 ' 40.00 * 16 / 100 = 6.40.
-                Ttl_Qv_16 = (DzMil - Ofca_sat) * inpt_PorcFzaVntID.Value / 100
+                Ttl_Qv_16 = (CmsnTfaNt - Ofca_sat) * inpt_PorcFzaVntID.Value / 100
                 Ttl_Qv_16 = Ttl_Qv_16.ToString("N2")
                 txtFrzaVnt16prcID.Value = Ttl_Qv_16
             End If
@@ -482,18 +482,18 @@ Public Class CargaEmisiones
                 txtQv84prcID.Value = 0
             Else
                 ' For example, 40.00 * 84 / 100 = 33.60.
-                Vnta_Qv84prc1 = (DzMil - Ofca_sat) * Inpt_PpCmsQvAID.Value / 100
+                Vnta_Qv84prc1 = (CmsnTfaNt - Ofca_sat) * Inpt_PpCmsQvAID.Value / 100
                 Vnta_Qv84prc1 = Vnta_Qv84prc1.ToString("N2")
                 txtQv84prcID.Value = Vnta_Qv84prc1
             End If
             'Celda: Comission Qv50prc
             'CelDA Calculo de QV5
-            Vnta_Qv05prc = MdzMil              '(Cuadro 2-$ Por Cantidad Fija)
+            Vnta_Qv05prc = CmsnTfaNtB              '(Cuadro 2-$ Por Cantidad Fija)
             Vnta_Qv05prc = Vnta_Qv05prc.ToString("N2")
             txtQv05prcID.Value = Vnta_Qv05prc
 
             'Celda:(Cuadro 2-$ Por Cantidad Fija) Suma Total Comisiones QV Vnta F_Vnt Corsprtva 
-            Qv_total = (Vnta_Qv84prc1 + Ttl_Qv_16) - DzMil
+            Qv_total = (Vnta_Qv84prc1 + Ttl_Qv_16) - CmsnTfaNt
             Qv_total = Qv_total.ToString("N2")
             txtValidacionID.Value = Qv_total
 
@@ -522,16 +522,16 @@ Public Class CargaEmisiones
             CbrSguroAsr1 = CbrSguroAsr1.ToString("N2")
             txtSeguroAssrID.Value = CbrSguroAsr1
 
-            Ruta_Busqueda = Nothing
+            AsesorNoSeguro = Nothing
             ' With no route entered the field is cleared. Otherwise it receives the selected
             ' office.
             If txtruta_GnrlID.Value.ToString = "" Then
-                Ruta_Busqueda = Nothing
+                AsesorNoSeguro = Nothing
             Else
-                Ruta_Busqueda = LstOfnaScrslID.SelectedValue.ToString
+                AsesorNoSeguro = LstOfnaScrslID.SelectedValue.ToString
             End If
 
-            txtAssrNoSeguroID.Value = Ruta_Busqueda
+            txtAssrNoSeguroID.Value = AsesorNoSeguro
 
         Catch ex As Exception
             ctr_modalinfoID.CargarTextModal("Hubo un error al generar el cálculo de los registros.", Modal_Accion.ok)
@@ -548,14 +548,11 @@ Public Class CargaEmisiones
     'Este código es para cargar el registro a la base de datos
     Public Sub CargaRegistro_BD(ByVal boo_Corptva As Boolean, ByVal boo_Freelance As Boolean, ByVal boo_V99 As Boolean)
 
-        Dim S_a As Integer = 0
+        Dim Resultado As Integer = 0
 
         Try
 
             Dim S_Nmbr_Pxr As String = txtPax_GnralID.Value.ToString
-            Dim S_Tp_CrpFrlck As Boolean = boo_Freelance                                       'TipoCorpFreelance / 1=Corp / 2=Free
-            Dim S_Tp_CrpFrlck1 As Boolean = boo_Corptva
-            Dim S_Tp_CrpFrlck2 As Boolean = boo_V99
 
             Dim S_Vlr_Crprtv As String = Lst_corporativaID.SelectedValue.ToString
             Dim S_Vlr_Frlck As String = Lst_FreelanceID.SelectedValue.ToString
@@ -566,8 +563,8 @@ Public Class CargaEmisiones
             ' element 0 of the split on "-" is the bare code, and only that is stored. For example
             ' "XX- Some Line" becomes "XX". A code that itself contains "-" would be cut at its
             ' first hyphen.
-            Dim Variable_123_1() As String = Split(S_LneaA, "-")
-            Dim S_LneaA1 As String = Variable_123_1(0)
+            Dim Partes_LneaA() As String = Split(S_LneaA, "-")
+            Dim S_LneaA1 As String = Partes_LneaA(0)
 
             Dim S_NoTk As String = txtTkt_GnrlID.Value.ToString
             ' The text is converted to Date using the server's current culture. An empty or
@@ -609,7 +606,7 @@ Public Class CargaEmisiones
             Dim S_Alicuota As Decimal = txtAlicuotaID.Value.ToString
 
             Dim S_Mnt_Cms_01 As Decimal = txtMontoCmsnID.Value.ToString
-            Dim S_FeeSltl_01 As Decimal = txtFeeJalnozoID.Value.ToString
+            Dim S_FeeJalnozo_01 As Decimal = txtFeeJalnozoID.Value.ToString
             Dim S_Fee_Frlck_01 As Decimal = txtFeeFreeLncID.Value.ToString
             Dim S_Asesor_01 As String = lst_asesorID.SelectedValue.ToString
             Dim S_Ofca_01 As String = LstOfnaScrslID.SelectedValue.ToString
@@ -629,7 +626,7 @@ Public Class CargaEmisiones
             Dim Pc_CmsnTfaNt_MontoB As Decimal = txtPc_CmsnTfaNt_MontoBID.Value
             Dim FeePrvdr As Decimal = inpt_CrgFeePorcCmsSgroID.Value.ToString
 
-            Dim S_Qv_Oprctn_Black As Decimal = inpt_PorcFzaVntID.Value.ToString
+            Dim S_PorcFzaVnt As Decimal = inpt_PorcFzaVntID.Value.ToString
             Dim S_Qv_Oprctn_Prcnt_84 As Decimal = Inpt_PpCmsQvAID.Value.ToString
             Dim S_Qv_Oprctn_Prcnt_05 As Decimal = Inpt_PpCmsQvBID.Value.ToString
             Dim S_Asssr_60_Oprctn As Decimal = Inpt_PpCmsAssorID.Value.ToString
@@ -639,22 +636,22 @@ Public Class CargaEmisiones
             Dim CnCpto_Txt As String = txtlocalizadorID.Value
 
             'campos ocultos
-            Dim IP = My.Computer.Name.ToString
+            Dim NombreMaquina = My.Computer.Name.ToString
             ' This throws if the session holds no "Nombre_User", and the Catch then reports a
             ' generic save error.
             Dim NomUser = Session("Nombre_User").ToString
 
-            Dim InstnciaUers As String
-            InstnciaUers = IP + " / " + NomUser
+            Dim InstanciaUser As String
+            InstanciaUser = NombreMaquina + " / " + NomUser
             'campos ocultos
 
-            S_a = objRequest.InsertarRegVentasTvMax(S_Nmbr_Pxr, S_Tp_CrpFrlck, S_Tp_CrpFrlck1, S_Tp_CrpFrlck2, S_Vlr_Crprtv, S_Vlr_Frlck, S_Ruta_Prms, S_LneaA1, S_NoTk, S_FchEmsn, S_KP, S_AssrNoSgr, S_Agnca_Prtnr, S_Tfa_NT, S_Tfa_Full, S_Fee_Ttl_Pasajero, S_Fee_Qv, S_Fee_No_Qv, S_PcntCmsn_Tfa_NT, S_PcntCmsn_Tfa_NTdll, S_CntidadDiaSgro, S_CostoDiaSgro, S_SubTtl_Sgro, S_Cargos_FeeCmsnFeeCmsn_Sgro, S_Cargos_FeeCmsnFeeCmsn_Sgro_TTL, S_AdmShg, S_Fee_Ttl_Cmsns, S_Ttl_Cargs_FeeCmsn, S_Mnt_Total_Cbr_Pxr35, S_Mnt_Cbr_Pxr92, S_Gncia_92prc, S_Gncia_Asndo_92prc, 0D, S_LstFrmPg, S_Fee_Agncia_Prtnr, S_Fee_Agncia_Prtnr_Cargos, S_Tfa_Cargos, S_Alicuota, S_Mnt_Cms_01, S_FeeSltl_01, S_Fee_Frlck_01, S_Asesor_01, S_Ofca_01, S_MsaAyd_01, S_FzaVnt16prc_01, S_Qv84prc_01, S_Qv05prc_01, S_Vlcn_01, S_Assrce60prc_01, S_MsaAyd40prc_01, S_Cargos_SgroAssrce_01, S_Nta_Vdr_01, InstnciaUers, Pc_CmsnTfaNt_Monto, Pc_CmsnTfaNt_MontoB, FeePrvdr, S_Qv_Oprctn_Black, S_Qv_Oprctn_Prcnt_84, S_Qv_Oprctn_Prcnt_05, S_Asssr_60_Oprctn, S_Msa_Oprctn_40, S_Mscra_Txt, CnCpto_Txt)
+            Resultado = objRequest.InsertarRegVentasTvMax(S_Nmbr_Pxr, boo_Freelance, boo_Corptva, boo_V99, S_Vlr_Crprtv, S_Vlr_Frlck, S_Ruta_Prms, S_LneaA1, S_NoTk, S_FchEmsn, S_KP, S_AssrNoSgr, S_Agnca_Prtnr, S_Tfa_NT, S_Tfa_Full, S_Fee_Ttl_Pasajero, S_Fee_Qv, S_Fee_No_Qv, S_PcntCmsn_Tfa_NT, S_PcntCmsn_Tfa_NTdll, S_CntidadDiaSgro, S_CostoDiaSgro, S_SubTtl_Sgro, S_Cargos_FeeCmsnFeeCmsn_Sgro, S_Cargos_FeeCmsnFeeCmsn_Sgro_TTL, S_AdmShg, S_Fee_Ttl_Cmsns, S_Ttl_Cargs_FeeCmsn, S_Mnt_Total_Cbr_Pxr35, S_Mnt_Cbr_Pxr92, S_Gncia_92prc, S_Gncia_Asndo_92prc, 0D, S_LstFrmPg, S_Fee_Agncia_Prtnr, S_Fee_Agncia_Prtnr_Cargos, S_Tfa_Cargos, S_Alicuota, S_Mnt_Cms_01, S_FeeJalnozo_01, S_Fee_Frlck_01, S_Asesor_01, S_Ofca_01, S_MsaAyd_01, S_FzaVnt16prc_01, S_Qv84prc_01, S_Qv05prc_01, S_Vlcn_01, S_Assrce60prc_01, S_MsaAyd40prc_01, S_Cargos_SgroAssrce_01, S_Nta_Vdr_01, InstanciaUser, Pc_CmsnTfaNt_Monto, Pc_CmsnTfaNt_MontoB, FeePrvdr, S_PorcFzaVnt, S_Qv_Oprctn_Prcnt_84, S_Qv_Oprctn_Prcnt_05, S_Asssr_60_Oprctn, S_Msa_Oprctn_40, S_Mscra_Txt, CnCpto_Txt)
 
             ' Return codes handled here: 1 means saved, -2 means the ticket number already exists,
             ' and any other value is reported as a generic save error.
-            If S_a = 1 Then
+            If Resultado = 1 Then
                 ctr_modalinfoID.CargarTextModal("Registros guardados correctamente.", Modal_Accion.refresh)
-            ElseIf S_a = -2 Then
+            ElseIf Resultado = -2 Then
                 ctr_modalinfoID.CargarTextModal("El registro no fue guardado. El número de boleto ya existe.", Modal_Accion.ok)
             Else
                 ctr_modalinfoID.CargarTextModal("Hubo un error al guardar los registros.", Modal_Accion.ok)
@@ -667,14 +664,14 @@ Public Class CargaEmisiones
     End Sub
     'Este código es para el SelectedIndexChanged
     Private Sub RbTipoCorpID_SelectedIndexChanged(sender As Object, e As EventArgs) Handles RbTipoCorpID.SelectedIndexChanged
-        Dim ValorAsignadoEnFechas As String = RbTipoCorpID.SelectedValue.ToString
+        Dim TipoPax As String = RbTipoCorpID.SelectedValue.ToString
 
         ' Only Freelance and Corporativa switch the two lists. Any other choice, such as V99,
         ' leaves them as they were.
-        If ValorAsignadoEnFechas = "Freelance" Then
+        If TipoPax = "Freelance" Then
             Lst_corporativaID.Enabled = False
             Lst_FreelanceID.Enabled = True
-        ElseIf ValorAsignadoEnFechas = "Corporativa" Then
+        ElseIf TipoPax = "Corporativa" Then
             Lst_corporativaID.Enabled = True
             Lst_FreelanceID.Enabled = False
         Else
@@ -684,30 +681,30 @@ Public Class CargaEmisiones
 
     Private Sub btn_GuardarID_ServerClick(sender As Object, e As EventArgs) Handles btn_GuardarID.ServerClick
 
-        Dim tcsel_01 As Boolean = False
-        Dim tcsel_02 As Boolean = False
-        Dim tcsel_03 As Boolean = False
+        Dim boo_Corptva As Boolean = False
+        Dim boo_Freelance As Boolean = False
+        Dim boo_V99 As Boolean = False
 
         ' At most one flag ends up True. If no type is selected, all three stay False and the save
         ' still goes ahead.
-        Dim ValorAsignadoEnFechas As String = RbTipoCorpID.SelectedValue.ToString
+        Dim TipoPax As String = RbTipoCorpID.SelectedValue.ToString
 
-        If ValorAsignadoEnFechas = "Freelance" Then
-            tcsel_02 = True
-            tcsel_01 = False
-            tcsel_03 = False
-        ElseIf ValorAsignadoEnFechas = "Corporativa" Then
-            tcsel_01 = True
-            tcsel_02 = False
-            tcsel_03 = False
-        ElseIf ValorAsignadoEnFechas = "V99" Then
-            tcsel_03 = True
-            tcsel_01 = False
-            tcsel_02 = False
+        If TipoPax = "Freelance" Then
+            boo_Freelance = True
+            boo_Corptva = False
+            boo_V99 = False
+        ElseIf TipoPax = "Corporativa" Then
+            boo_Corptva = True
+            boo_Freelance = False
+            boo_V99 = False
+        ElseIf TipoPax = "V99" Then
+            boo_V99 = True
+            boo_Corptva = False
+            boo_Freelance = False
         Else
         End If
 
-        CargaRegistro_BD(tcsel_01, tcsel_02, tcsel_03)
+        CargaRegistro_BD(boo_Corptva, boo_Freelance, boo_V99)
     End Sub
 
     Private Sub btn_RfrsID_ServerClick(sender As Object, e As EventArgs) Handles btn_RfrsID.ServerClick
