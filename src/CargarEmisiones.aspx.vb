@@ -68,14 +68,14 @@ Public Class CargarEmisiones
     Public Sub LlenaListAgenciaPartner()
         'Se declaran las variables 
         Dim Query_Datos As String = Nothing
-        Dim cn As SqlDataAdapter
+        Dim da As SqlDataAdapter
         Dim Dato As DataTable
 
         Query_Datos = "SELECT * FROM dbo.AgenciaPartner"
-        cn = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
+        da = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
         Dato = New DataTable
         Try
-            cn.Fill(Dato)
+            da.Fill(Dato)
             lst_AgenciaID.DataSource = Dato
             ' No text field is set, so each item shows its AgenciaPartner value as its text. That
             ' value is also what gets saved.
@@ -89,14 +89,14 @@ Public Class CargarEmisiones
     Public Sub LlenarListFormaPago()
         'Se declaran las variables 
         Dim Query_Datos As String = Nothing
-        Dim cn As SqlDataAdapter
+        Dim da As SqlDataAdapter
         Dim Dato As DataTable
 
         Query_Datos = "SELECT * FROM dbo.FormaDePago"
-        cn = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
+        da = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
         Dato = New DataTable
         Try
-            cn.Fill(Dato)
+            da.Fill(Dato)
             Lst_FormaPagoID.DataSource = Dato
             Lst_FormaPagoID.DataValueField = "FormaDePago"
             Lst_FormaPagoID.DataBind()
@@ -108,14 +108,14 @@ Public Class CargarEmisiones
     Public Sub LlenarListOfnsScrsl()
         'Se declaran las variables 
         Dim Query_Datos As String = Nothing
-        Dim cn As SqlDataAdapter
+        Dim da As SqlDataAdapter
         Dim Dato As DataTable
 
         Query_Datos = "SELECT * FROM dbo.Oficinas"
-        cn = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
+        da = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
         Dato = New DataTable
         Try
-            cn.Fill(Dato)
+            da.Fill(Dato)
             LstOfnaScrslID.DataSource = Dato
             LstOfnaScrslID.DataValueField = "Oficinas"
             LstOfnaScrslID.DataBind()
@@ -127,14 +127,14 @@ Public Class CargarEmisiones
     Public Sub LlenarListCorporativa()
         'Se declaran las variables 
         Dim Query_Datos As String = Nothing
-        Dim cn As SqlDataAdapter
+        Dim da As SqlDataAdapter
         Dim Dato As DataTable
 
         Query_Datos = "SELECT EMPRESA, STATUS FROM TurboSabre.dbo.NIVEL_PRIMARIO"
-        cn = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
+        da = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
         Dato = New DataTable
         Try
-            cn.Fill(Dato)
+            da.Fill(Dato)
             Lst_corporativaID.DataSource = Dato
             Lst_corporativaID.DataValueField = "EMPRESA"
             Lst_corporativaID.DataBind()
@@ -146,14 +146,14 @@ Public Class CargarEmisiones
     Public Sub LlenarListLa()
         'Se declaran las variables 
         Dim Query_Datos As String = Nothing
-        Dim cn As SqlDataAdapter
+        Dim da As SqlDataAdapter
         Dim Dato As DataTable
 
         Query_Datos = "SELECT Codigo, Codigo + '- ' + Descripcion AS Linea_Aerea FROM Conciliacion_QV.dbo.CodAerolineas"
-        cn = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
+        da = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
         Dato = New DataTable
         Try
-            cn.Fill(Dato)
+            da.Fill(Dato)
             Lst_LaID.DataSource = Dato
 
             Lst_LaID.DataMember = "Codigo"
@@ -170,14 +170,14 @@ Public Class CargarEmisiones
     Public Sub LlenarLstFreelance()
         'Se declaran las variables 
         Dim Query_Datos As String = Nothing
-        Dim cn As SqlDataAdapter
+        Dim da As SqlDataAdapter
         Dim Dato As DataTable
 
         Query_Datos = "SELECT Asesor FROM TurboSabre.dbo.Asesores WHERE Ubic_Asesor = 'Free Lance' ORDER BY Asesor ASC"
-        cn = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
+        da = New SqlDataAdapter(Query_Datos, ConnectionStrings("CargarEmisiones").ConnectionString)
         Dato = New DataTable
         Try
-            cn.Fill(Dato)
+            da.Fill(Dato)
             Lst_FreelanceID.DataSource = Dato
 
             Lst_FreelanceID.DataMember = "Asesor"
@@ -221,14 +221,14 @@ Public Class CargarEmisiones
         Dim dec_mont_cobrdo0916 As Double
         Dim dec_Dif_092 As Double
         Dim dec_Gncia2 As Double
-        Dim dec_Fee_Agnc_ANd As Double
+        Dim dec_Fee_Agnc_Crgos As Double
         Dim dec_TotalVtaBs As Double
         Dim dec_MontoBrtoCmsn As Double
 
         Dim dec_Alicuota As Double
         Dim dec_Mont_Neto_Cmsn As Double
-        Dim dec_FeeJalnozo As Double
-        Dim str_AsesrNoSlpttr As String = Nothing
+        Dim dec_Validacion As Double
+        Dim str_AsesrNoSeguro As String = Nothing
         Dim dec_MsaAyd40prc As Double
         Dim dec_SeguroAssr As Double
 
@@ -372,22 +372,22 @@ Public Class CargarEmisiones
         'Calculo de Fee y Cargos
         'Para partner tarjeta de credito se calculan aparte para jalnozo
 
-        dec_Fee_Agnc_ANd = 0
+        dec_Fee_Agnc_Crgos = 0
 
         ' When payment is TC, the grossed-up charge and the Jalnozo fee are added to the partner
         ' agency fee. Any other payment method carries the agency fee alone.
         If Lst_FormaPagoID.SelectedValue.ToString = "TC" Then
-            dec_Fee_Agnc_ANd = dec_CrgFeePrcCmsSgro + CDbl(txtFeeAgncaPrtnrID.Value) + CDbl(txtFeeJalnozoID.Value)
+            dec_Fee_Agnc_Crgos = dec_CrgFeePrcCmsSgro + CDbl(txtFeeAgncaPrtnrID.Value) + CDbl(txtFeeJalnozoID.Value)
         Else
-            dec_Fee_Agnc_ANd = CDbl(txtFeeAgncaPrtnrID.Value)
+            dec_Fee_Agnc_Crgos = CDbl(txtFeeAgncaPrtnrID.Value)
         End If
 
-        dec_Fee_Agnc_ANd = CDbl(dec_Fee_Agnc_ANd.ToString("N2"))
-        txtFeeAgnPrnrCrgosID.Value = CStr(dec_Fee_Agnc_ANd)
+        dec_Fee_Agnc_Crgos = CDbl(dec_Fee_Agnc_Crgos.ToString("N2"))
+        txtFeeAgnPrnrCrgosID.Value = CStr(dec_Fee_Agnc_Crgos)
 
         'Formula Total Precio Venta + Fee  Cargo
 
-        dec_TotalVtaBs = CDbl(txtTarifaFull_ParnID.Value) + dec_Fee_Agnc_ANd
+        dec_TotalVtaBs = CDbl(txtTarifaFull_ParnID.Value) + dec_Fee_Agnc_Crgos
         dec_TotalVtaBs = CDbl(dec_TotalVtaBs.ToString("N2"))
         txtFeeCrgosID.Value = CStr(dec_TotalVtaBs)
 
@@ -441,9 +441,9 @@ Public Class CargarEmisiones
 
 
         'Formula Validacion de Tarifa
-        dec_FeeJalnozo = dec_84Prc + dec_16Prc - dec_Pc8
-        dec_FeeJalnozo = CDbl(dec_FeeJalnozo.ToString("N2"))
-        txtValidacionID.Value = CStr(dec_FeeJalnozo)
+        dec_Validacion = dec_84Prc + dec_16Prc - dec_Pc8
+        dec_Validacion = CDbl(dec_Validacion.ToString("N2"))
+        txtValidacionID.Value = CStr(dec_Validacion)
 
         'Formula  60% Fee 16
         Dim dec_60Prc As Double
@@ -466,14 +466,14 @@ Public Class CargarEmisiones
 
 
         'Formula Nombre Jalnozo
-        str_AsesrNoSlpttr = Nothing
+        str_AsesrNoSeguro = Nothing
         ' A blank route clears this field. Otherwise the field takes the selected office value.
         If txtruta_GnrlID.Value.ToString = "" Then
-            str_AsesrNoSlpttr = Nothing
+            str_AsesrNoSeguro = Nothing
         Else
-            str_AsesrNoSlpttr = LstOfnaScrslID.SelectedValue.ToString
+            str_AsesrNoSeguro = LstOfnaScrslID.SelectedValue.ToString
         End If
-        txtAssrNoSeguroID.Value = CStr(str_AsesrNoSlpttr)
+        txtAssrNoSeguroID.Value = str_AsesrNoSeguro
 
 
     End Sub
@@ -500,9 +500,6 @@ Public Class CargarEmisiones
         Formulas()
 
         Dim str_Pax_Gnrl As String = txtPax_GnralID.Value.ToString
-        Dim bool_Corptva As Boolean = boo_Corptva
-        Dim bool_Freelance As Boolean = boo_Freelance
-        Dim bool_V99 As Boolean = boo_V99
 
         Dim str_cmpniaCoorp As String = Lst_corporativaID.SelectedValue.ToString
         Dim str_NmbreLstFreLe As String = Lst_FreelanceID.SelectedValue.ToString
@@ -514,7 +511,7 @@ Public Class CargarEmisiones
 
         Dim dateTime_FhaEmsn As DateTime = CDate(txtFecEmsn_GnrlID.Value)
 
-        Dim int_KpID As Decimal = CDec(txtKpID.Value.ToString)
+        Dim decmal_KpID As Decimal = CDec(txtKpID.Value.ToString)
         Dim str_AssrNoSguro As String = txtAssrNoSeguroID.Value.ToString
         Dim str_NombreAgcia As String = lst_AgenciaID.SelectedValue.ToString
 
@@ -558,7 +555,7 @@ Public Class CargarEmisiones
         Dim decmal_Alicuota As Decimal = CDec(txtAlicuotaID.Value.ToString)
 
         Dim decmal_MontoCmsn As Decimal = CDec(txtMontoCmsnID.Value.ToString)
-        Dim decmal_FeeSalp As Decimal = CDec(txtFeeJalnozoID.Value.ToString)
+        Dim decmal_FeeJalnozo As Decimal = CDec(txtFeeJalnozoID.Value.ToString)
         Dim decmal_FeeFreeLce As Decimal = CDec(txtFeeFreeLncID.Value.ToString)
 
         Dim str_Asesor As String = txtAsesorID.Value.ToString
@@ -587,15 +584,13 @@ Public Class CargarEmisiones
         Dim decmal_AssrPP_01 As Decimal = CDec(Inpt_PpCmsAssorID.Value.ToString)
         Dim decmal_MA_40prcPP As Decimal = CDec(Inpt_PpCmsMsaAydID.Value.ToString)
 
-        Dim decmal_Cmsn_091 As Decimal
-
         Dim str_NotasID As String = txt_notasID.Value.ToString
 
         ' My.Computer.Name is the name of the machine running this code, which is the web server.
         ' It is not the user's machine.
         Dim str_MaquinaUsuario As String = My.Computer.Name.ToString
 
-        id_CargEmsn = objRequest.InsertarRegVentasTvMax(str_Pax_Gnrl, bool_Freelance, bool_Corptva, bool_V99, str_cmpniaCoorp, str_NmbreLstFreLe, str_ruta_Gnrl, str_LA, str_Tkt_GnrlID, dateTime_FhaEmsn, int_KpID, str_AssrNoSguro, str_NombreAgcia, decmal_TarifNta, decmal_TarifFull, decmal_FeeTotalPax, decmal_FeeQv, decmal_FeeNoQv, decmal_8Porc_Cmsn, decmal_05Porc_Cmsn, int_DiaSgroPax, decmal_CostoDia, decmal_TtSgroPax, decmal_35Porc_A, decmal_35Porc_B, decmal_AMD, decmal_FeeCmsn_SgroPax, decmal_CargToal, decmal_MontoCobPax, decmal_MontoCbr092, decmal_Gncia092, decmal_Gncia2, decmal_Cmsn_091, str_FormaPago, decmal_FeeAgncaPartner, decmal_FeeAgnPrnrCrgo, decmal_FeeCrgo, decmal_Alicuota, decmal_MontoCmsn, decmal_FeeSalp, decmal_FeeFreeLce, str_Asesor, str_Oficina, str_MesaAyd, decmal_FzaVnta16prc, decmal_Qv84prc, decmal_Qv05prc, decmal_Validacion, decmal_Asesor60prc, decmal_Ayd40prc, decmal_SguroAssr, str_NotasID, str_MaquinaUsuario, decmal_Cmsn_TfaNt, decmal_Cmsn_TfaNtB, decmal_CrgFeePorcCmsSgro, decmal_PorcFzaVnta, decmal_Qv84PrcPP_A, decmal_Qv84PrcPP_B, decmal_AssrPP_01, decmal_MA_40prcPP, Nothing, Nothing)
+        id_CargEmsn = objRequest.InsertarRegVentasTvMax(str_Pax_Gnrl, boo_Freelance, boo_Corptva, boo_V99, str_cmpniaCoorp, str_NmbreLstFreLe, str_ruta_Gnrl, str_LA, str_Tkt_GnrlID, dateTime_FhaEmsn, decmal_KpID, str_AssrNoSguro, str_NombreAgcia, decmal_TarifNta, decmal_TarifFull, decmal_FeeTotalPax, decmal_FeeQv, decmal_FeeNoQv, decmal_8Porc_Cmsn, decmal_05Porc_Cmsn, int_DiaSgroPax, decmal_CostoDia, decmal_TtSgroPax, decmal_35Porc_A, decmal_35Porc_B, decmal_AMD, decmal_FeeCmsn_SgroPax, decmal_CargToal, decmal_MontoCobPax, decmal_MontoCbr092, decmal_Gncia092, decmal_Gncia2, 0D, str_FormaPago, decmal_FeeAgncaPartner, decmal_FeeAgnPrnrCrgo, decmal_FeeCrgo, decmal_Alicuota, decmal_MontoCmsn, decmal_FeeJalnozo, decmal_FeeFreeLce, str_Asesor, str_Oficina, str_MesaAyd, decmal_FzaVnta16prc, decmal_Qv84prc, decmal_Qv05prc, decmal_Validacion, decmal_Asesor60prc, decmal_Ayd40prc, decmal_SguroAssr, str_NotasID, str_MaquinaUsuario, decmal_Cmsn_TfaNt, decmal_Cmsn_TfaNtB, decmal_CrgFeePorcCmsSgro, decmal_PorcFzaVnta, decmal_Qv84PrcPP_A, decmal_Qv84PrcPP_B, decmal_AssrPP_01, decmal_MA_40prcPP, Nothing, Nothing)
 
     End Sub
 
