@@ -14,11 +14,11 @@ Public Class Request
                                 Optional ByVal strLineaAerea As String = Nothing,
                                 Optional ByVal strTkt As String = Nothing,
                                 Optional ByVal dtFechaEmsn As Date = Nothing,
-                                Optional ByVal intKp As Decimal = 0,
+                                Optional ByVal decKp As Decimal = 0,
                                 Optional ByVal strAsesorNovntSgros As String = Nothing,
                                 Optional ByVal strAgencia As String = Nothing,
-                                Optional ByVal intPartner_TfaNeta As Decimal = 0,
-                                Optional ByVal intPartner_TfaFull As Decimal = 0,
+                                Optional ByVal decPartner_TfaNeta As Decimal = 0,
+                                Optional ByVal decPartner_TfaFull As Decimal = 0,
                                 Optional ByVal PcobroQv_FcPaxTotal As Decimal = 0,
                                 Optional ByVal PcobroQv_FcPaxQv As Decimal = 0,
                                 Optional ByVal PcobroQv_FcPaxNoQv As Decimal = 0,
@@ -60,7 +60,7 @@ Public Class Request
                                 Optional ByVal Porc_PCobroQVCmsTn_V1 As Decimal = 0,
                                 Optional ByVal Porc_PCobroQVCmsTn_V2 As Decimal = 0,
                                 Optional ByVal Porc_PCobroQVFeeCmsSgro As Decimal = 0,
-                                Optional ByVal Porc_Porc_PPagoCmsFzVnt As Decimal = 0,
+                                Optional ByVal Porc_PPagoCmsFzVnt As Decimal = 0,
                                 Optional ByVal Porc_PPagoCmsQV_V1 As Decimal = 0,
                                 Optional ByVal Porc_PPagoCmsQV_V2 As Decimal = 0,
                                 Optional ByVal Porc_PPagoCmsAsesor As Decimal = 0,
@@ -71,7 +71,6 @@ Public Class Request
         Dim intResult As Integer = 0
         ' One command and one connection per call, with nothing shared between calls.
         Dim oCMD As New SqlCommand("VP_InsertarRegistroTvMax")
-        Dim intSqlReturn As New SqlParameter
 
         Try
             With oCMD
@@ -90,11 +89,11 @@ Public Class Request
                 .Parameters.AddWithValue("Aerolinea", strLineaAerea)
                 .Parameters.AddWithValue("NroTKT", strTkt)
                 .Parameters.AddWithValue("FechaEmision", dtFechaEmsn)
-                .Parameters.AddWithValue("PorcentajeComision", intKp)
+                .Parameters.AddWithValue("PorcentajeComision", decKp)
                 .Parameters.AddWithValue("Asesor_SinVtaSeguro", strAsesorNovntSgros)
                 .Parameters.AddWithValue("PartnerAgencia", strAgencia)
-                .Parameters.AddWithValue("PartnerTarifaNeta", intPartner_TfaNeta)
-                .Parameters.AddWithValue("PartnerTarifaFull", intPartner_TfaFull)
+                .Parameters.AddWithValue("PartnerTarifaNeta", decPartner_TfaNeta)
+                .Parameters.AddWithValue("PartnerTarifaFull", decPartner_TfaFull)
                 .Parameters.AddWithValue("FeePaxTotal", PcobroQv_FcPaxTotal)
                 .Parameters.AddWithValue("FeePaxQV", PcobroQv_FcPaxQv)
                 .Parameters.AddWithValue("FeePaxNoQV", PcobroQv_FcPaxNoQv)
@@ -139,7 +138,7 @@ Public Class Request
                 .Parameters.AddWithValue("Porc_PCobroQVCmsTn_V1", Porc_PCobroQVCmsTn_V1)
                 .Parameters.AddWithValue("Porc_PCobroQVCmsTn_V2", Porc_PCobroQVCmsTn_V2)
                 .Parameters.AddWithValue("Porc_PCobroQVFeeCmsSgro", Porc_PCobroQVFeeCmsSgro)
-                .Parameters.AddWithValue("Porc_Porc_PPagoCmsFzVnt", Porc_Porc_PPagoCmsFzVnt)
+                .Parameters.AddWithValue("Porc_Porc_PPagoCmsFzVnt", Porc_PPagoCmsFzVnt)
                 .Parameters.AddWithValue("Porc_PPagoCmsQV_V1", Porc_PPagoCmsQV_V1)
                 .Parameters.AddWithValue("Porc_PPagoCmsQV_V2", Porc_PPagoCmsQV_V2)
                 .Parameters.AddWithValue("Porc_PPagoCmsAsesor", Porc_PPagoCmsAsesor)
