@@ -375,11 +375,8 @@ Public Class Consulta
                     Using sda As New SqlDataAdapter()
                         .Connection = con
                         sda.SelectCommand = cmd
-                        Using ds As New DataSet()
-                            Dim dts As New DataTable()
-                            sda.Fill(dts)
-                            Return dts
-                        End Using
+                        sda.Fill(dt)
+                        Return dt
                     End Using
                 End With
             End Using
@@ -409,11 +406,7 @@ Public Class Consulta
         Dim pageNum As DropDownList = CType(sender, DropDownList)
         Dim val As Integer = 0
         If Integer.TryParse(pageNum.Text.Trim(), val) AndAlso val > 0 AndAlso val <= Grdvw_consultaID.PageCount Then
-            If Integer.TryParse(pageNum.Text.Trim(), val) AndAlso val > 0 AndAlso val <= Grdvw_consultaID.PageCount Then
-                Grdvw_consultaID.PageIndex = val - 1
-            Else
-                Grdvw_consultaID.PageIndex = 0
-            End If
+            Grdvw_consultaID.PageIndex = val - 1
         End If
         LlenarGridConsulta()
     End Sub

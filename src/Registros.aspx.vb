@@ -23,7 +23,7 @@ Public Class Registros
     ''' Queries and rebinds the whole table on each call. Paging handlers must set PageIndex first,
     ''' because the GridView pages the full DataTable in memory.
     ''' </summary>
-    Sub LlenarGrigRegistros()
+    Sub LlenarGridRegistros()
         pnl_GridRegID.Visible = True
         Dim Where_gridRows As String = Nothing
         Dim mesSeleccionado As String = lst_Meses.SelectedValue.ToString
@@ -44,8 +44,7 @@ Public Class Registros
             Case "Diciembre" : Where_gridRows = "where MONTH(FechaEmision) = 12" : txt_MesID.InnerText = "DICIEMBRE"
             Case "Todos" : Where_gridRows = Nothing : txt_MesID.InnerText = "TODOS"
         End Select
-        Dim query As String = "select * from dbo.BD_VentasDolares"
-        query = "select * from dbo.BD_VentasDolares " & Where_gridRows
+        Dim query As String = "select * from dbo.BD_VentasDolares " & Where_gridRows
         Dim da As SqlDataAdapter = New SqlDataAdapter(query, _str_Conexion)
         Dim dt As DataTable = New DataTable()
         Try
@@ -63,23 +62,19 @@ Public Class Registros
     ''' PageCount leaves the current page unchanged.
     ''' </summary>
     Protected Sub GoPage(ByVal sender As Object, ByVal e As EventArgs)
-        Dim trgr_valor As DropDownList = CType(sender, DropDownList)
+        Dim pageList As DropDownList = CType(sender, DropDownList)
         Dim pageNumber As Integer = 0
-        If Integer.TryParse(trgr_valor.Text.Trim(), pageNumber) AndAlso pageNumber > 0 AndAlso pageNumber <= GriVw_RegID.PageCount Then
-            If Integer.TryParse(trgr_valor.Text.Trim(), pageNumber) AndAlso pageNumber > 0 AndAlso pageNumber <= GriVw_RegID.PageCount Then
-                ' The dropdown is 1-based and PageIndex is zero-based, so page 3 becomes index 2.
-                GriVw_RegID.PageIndex = pageNumber - 1
-            Else
-                GriVw_RegID.PageIndex = 0
-            End If
+        If Integer.TryParse(pageList.Text.Trim(), pageNumber) AndAlso pageNumber > 0 AndAlso pageNumber <= GriVw_RegID.PageCount Then
+            ' The dropdown is 1-based and PageIndex is zero-based, so page 3 becomes index 2.
+            GriVw_RegID.PageIndex = pageNumber - 1
         End If
-        LlenarGrigRegistros()
+        LlenarGridRegistros()
     End Sub
 
     Private Sub GriVw_RegID_PageIndexChanging(sender As Object, e As GridViewPageEventArgs) Handles GriVw_RegID.PageIndexChanging
         ' Must be set before rebinding, or the old page is shown.
         GriVw_RegID.PageIndex = e.NewPageIndex
-        LlenarGrigRegistros()
+        LlenarGridRegistros()
     End Sub
 
     Private Sub GriVw_RegID_RowDataBound(sender As Object, e As GridViewRowEventArgs) Handles GriVw_RegID.RowDataBound
@@ -99,11 +94,11 @@ Public Class Registros
     End Sub
 
     Private Sub LnkCalcularID_Click(sender As Object, e As EventArgs) Handles LnkCalcularID.Click
-        LlenarGrigRegistros()
+        LlenarGridRegistros()
     End Sub
 
     Private Sub btn_filtr_GenerarId_Click(sender As Object, e As EventArgs) Handles btn_filtr_GenerarId.Click
-        LlenarGrigRegistros()
+        LlenarGridRegistros()
     End Sub
 
     Private Sub btn_filtr_CanlrId_Click(sender As Object, e As EventArgs) Handles btn_filtr_CanlrId.Click
