@@ -149,7 +149,6 @@ Public Class Consulta
     End Sub
 
     Sub LlenarGridConsulta()
-        Dim iCont As Integer = 0
         Dim WHERE As String = Nothing
         Dim strConsulta As String = Nothing
         Dim strConsultaCount As String = Nothing
